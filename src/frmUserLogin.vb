@@ -5,7 +5,7 @@ Imports System.IO
 
 
 Public Class frmUserLogin
-    Private _configPath As String = Global.Tools._ConfigDriver & "\MicrocodeConfig\Config"
+    Private _configPath As String = Tools._ConfigDriver & "\MicrocodeConfig\Config"
     Private _isRemoteUser As Boolean = False
     Public Property dIsSupperUser As Boolean = False
 
@@ -219,6 +219,6 @@ Public Class frmUserLogin
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub butt_ChgUserPassword_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles butt_ChgUserPassword.LinkClicked
-        Global.Tools.changePassword(oRemote, myPz, Me.text_User.Text.Trim)
+        Tools.changePassword(oRemote, myPz, Me.text_User.Text.Trim)
     End Sub
 End Class
