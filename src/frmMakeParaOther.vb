@@ -38,7 +38,7 @@ Public Class frmMakeParaOther
         ' Sections remoting1 to remoting100 are read in order, and the first one with an empty IP
         ' ends the list. So a gap hides every later entry, and at most 100 load.
         For index As Integer = 1 To 100
-            sTmp = RIni(_ConfigPath & "\remoteOtheritem.ini", "remoting" & index.ToString, "IP", "")
+            sTmp = RIni(_ConfigPath & "\remoteOtherItem.ini", "remoting" & index.ToString, "IP", "")
 
             If sTmp = "" Then Exit For
             Dim remoteItem As New RemotingItem

@@ -53,12 +53,15 @@ Public Module Runner
       Exit Sub
     End If
     waited = 0
-    Dim s As KeyValuePair(Of String, Action(Of Form)) = steps.Dequeue()
-    Try
-      s.Value.Invoke(f)
-    Catch ex As Exception
-      Abort(ex)
-    End Try
+    Dim act As Action(Of Form) = steps.Dequeue().Value
+    ' Run outside the tick: Mono fires no tick while one runs, and a step may open a dialog.
+    f.BeginInvoke(New MethodInvoker(Sub()
+                                      Try
+                                        act.Invoke(f)
+                                      Catch ex As Exception
+                                        Abort(ex)
+                                      End Try
+                                    End Sub))
   End Sub
 
   Private Sub Abort(ByVal ex As Exception)

@@ -1,6 +1,7 @@
 /* Stand-in for the Windows library kernel32 under Mono: the INI profile-string functions
  * (GetPrivateProfileStringA/W, WritePrivateProfileStringA/W) and GetModuleFileName.
  * Mono hands the W functions the same UTF-8 buffers as the A ones, so both take char*.
+ * Mono copies each ByVal String buffer of a Declare back into the caller's variable.
  * Build: cc -shared -fPIC -o libkernel32.so kernel32.c */
 #include <stdio.h>
 #include <stdlib.h>
@@ -15,6 +16,13 @@ static void unix_path(const char *in, char *out, size_t n) {
     size_t i;
     for (i = 0; in[i] && i + 1 < n; i++) out[i] = in[i] == '\\' ? '/' : in[i];
     out[i] = 0;
+}
+
+/* Mono decodes only the first N bytes back (N: the string's length in characters), which may end
+ * inside a UTF-8 character: the inputs, which the callers do not read again, become ASCII. */
+static void fit_for_mono(const char *text) {
+    unsigned char *s = (unsigned char *)text;
+    for (; s && *s; s++) if (*s >= 0x80) *s = '?';
 }
 
 static char *read_all(const char *path) {
@@ -84,9 +92,11 @@ static int get_profile(const char *app, const char *key, const char *def, char *
     }
     n = (int)strlen(found);
     if (n > size - 1) n = size - 1;
-    memcpy(ret, found, n);
+    while (n > 0 && ((unsigned char)found[n] & 0xC0) == 0x80) n--;
+    memmove(ret, found, n);
     ret[n] = 0;
     free(text);
+    fit_for_mono(app); fit_for_mono(key); fit_for_mono(def); fit_for_mono(file);
     return n;
 }
 
@@ -96,7 +106,11 @@ static int write_profile(const char *app, const char *key, const char *value, co
     FILE *f;
     unix_path(file, path, sizeof path);
     text = read_all(path);
-    if (!(f = fopen(path, "wb"))) { free(text); return 0; }
+    if (!(f = fopen(path, "wb"))) {
+        free(text);
+        fit_for_mono(app); fit_for_mono(key); fit_for_mono(value); fit_for_mono(file);
+        return 0;
+    }
     for (line = text; line && *line; line = next) {
         next = strchr(line, '\n');
         if (next) *next++ = 0;
@@ -118,6 +132,7 @@ static int write_profile(const char *app, const char *key, const char *value, co
     }
     fclose(f);
     free(text);
+    fit_for_mono(app); fit_for_mono(key); fit_for_mono(value); fit_for_mono(file);
     return 1;
 }
 
