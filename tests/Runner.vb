@@ -45,7 +45,16 @@ Public Module Runner
   End Sub
 
   Private Sub timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
-    If steps.Count = 0 Then Exit Sub
+    ' Mono's finalizer of an undisposed dialog lays out its owner, whose font may be gone by then.
+    For Each shown As Form In Application.OpenForms
+      GC.SuppressFinalize(shown)
+    Next
+    If steps.Count = 0 Then
+      ' A dialog that no step expects would wait for ever.
+      waited = If(Application.OpenForms.Cast(Of Form).Any(Function(x) x.Visible), waited + 1, 0)
+      If waited > 200 Then Abort(New TimeoutException("a form that no step expects"))
+      Exit Sub
+    End If
     Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = steps.Peek().Key)
     If f Is Nothing Then
       waited += 1
@@ -66,6 +75,7 @@ Public Module Runner
 
   Private Sub Abort(ByVal ex As Exception)
     If stepError Is Nothing Then stepError = ex
+    waited = 0
     steps.Clear()
     For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
       f.Close()
