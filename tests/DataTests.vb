@@ -187,3 +187,44 @@ Public Class LoginTests
     Check(Tools.checkUser(p, r, pz, True) AndAlso p.webuserId = "clerk", "logged in with the changed password")
   End Sub
 End Class
+
+Public Class WebServiceTests
+  Private Shared Function Web() As webServiceProxy.RemoteWSDb
+    Return CType(Tools.getWebRemote("admin", "admin123", Para()), webServiceProxy.RemoteWSDb)
+  End Function
+
+  Public Shared Sub ConnectQueryAndRoles()
+    Dim w As webServiceProxy.RemoteWSDb = Web()
+    Check(w.Url = "http://127.0.0.1:52888/RemoteWSDb.asmx", w.Url)
+    Check(CType(Tools.getWebRemotePro("admin", "admin123", Para()), webServiceProcProxy.RemoteWsProc).Url = "http://127.0.0.1:52888/RemoteWSProc.asmx", "proc proxy")
+    Check(Tools.getWebuserDatatable(w, "clerk").Rows(0)("JL").ToString = "N", "webuser")
+    Check(Tools.getEmpDatatable(w, "E001").Rows(0)("webid").ToString = "clerk", "Employees")
+    Check(Tools.getDepartmentDatatable(w, "D01").Rows(0)("name").ToString = "Sales", "dept_team")
+    Dim ds As DataSet = Tools.get_WebUser_Emp_detp_fromWebuserId(w, "clerk")
+    Check(ds.Tables("Dept_team").Rows(0)("flno").ToString = "D01" AndAlso ds.Tables("Employees").Rows.Count = 1 AndAlso ds.Tables("webuser").Rows.Count = 1, "three tables")
+    Check(Tools.getZipDataSet(w, "select * from dept_team;select * from emp0", "a,b").Tables("b").Rows.Count = 1, "getZipDataSet")
+    Check(Tools.getZipDataTable(w, "select * from dept_team").Rows.Count = 2, "getZipDataTable")
+    ds = Tools.getUserRole(w, AppGuid)
+    Check(ds.Tables("userRole0").Rows.Count = 1 AndAlso ds.Tables("userRole1").Rows.Count = 2, "roles")
+    w.mSerValue = Nothing
+    Try
+      Tools.getZipDataTable(w, "select 1")
+      Check(False, "a call without the mSer header is refused")
+    Catch ex As Web.Services.Protocols.SoapException
+    End Try
+  End Sub
+
+  Public Shared Sub LoginOverTheWebService()
+    Dim p As StartPara = Para()
+    WhenShown("frmUserLogin", Sub(f)
+                                Find(f, "text_User").Text = "clerk"
+                                Find(f, "text_Password").Text = "bad"
+                                Click(f, "butt_Ok")
+                                Check(Find(f, "lab_error").Visible, "wrong password")
+                                Find(f, "text_Password").Text = "clerk123"
+                                Click(f, "butt_Ok")
+                              End Sub)
+    Check(Tools.checkUser(p, Web(), Nothing), "logged in")
+    Check(p.webuserId = "clerk" AndAlso p.dep_Id = "D01" AndAlso p.Emp_Id = "E001", "user, department and employee")
+  End Sub
+End Class

@@ -136,3 +136,27 @@ Public Class ServerPickTests
     Check(Tools.getFormPara("XSzunzer") Is Nothing, "quit gives Nothing")
   End Sub
 End Class
+
+Public Class RemoteLogonTests
+  Public Shared Sub LogonExeGivesTheStartPara()
+    Dim sLogon As String = AppDomain.CurrentDomain.BaseDirectory & "Logon.exe"
+    IO.File.Copy(AppDomain.CurrentDomain.BaseDirectory & "../../../../stubs/Logon/bin/Debug/net48/Logon.exe", sLogon, True)
+    Dim env As New Dictionary(Of String, String) From {{"LOGON_IP", "127.0.0.1"}, {"LOGON_PORT", "52888"}, {"LOGON_REMOTINGPORT", "8000"}, {"LOGON_USERID", "clerk"}}
+    Try
+      For Each kv As KeyValuePair(Of String, String) In env
+        Environment.SetEnvironmentVariable(kv.Key, kv.Value)
+      Next
+      Dim p As StartPara = Tools.getFormPara()
+      Check(p.webuserId = "clerk" AndAlso p.netPara.endPoint(False) = "tcp://127.0.0.1:8000/Server/RemoteObject" AndAlso p.netParaPro.netMode = RemoteMode.client, "Remoting")
+      Check(p.webPara.endPoint(False) = "http://127.0.0.1:52888/RemoteWSDb.asmx" AndAlso p.webParaPro.endPoint(False) = "http://127.0.0.1:52888/RemoteWSProc.asmx", "web service")
+      Check(Not IO.File.Exists(Dir & "/meLcb09eaf19a17.tmp"), "shared file deleted")
+      Environment.SetEnvironmentVariable("LOGON_IP", Nothing)
+      Check(Tools.getFormPara() Is Nothing, "Server=0 gives Nothing")
+    Finally
+      IO.File.Delete(sLogon)
+      For Each kv As KeyValuePair(Of String, String) In env
+        Environment.SetEnvironmentVariable(kv.Key, Nothing)
+      Next
+    End Try
+  End Sub
+End Class

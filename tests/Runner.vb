@@ -15,7 +15,8 @@ Public Module Runner
   Public Sub Main()
     IO.Directory.CreateDirectory(Dir)
     Environment.SetEnvironmentVariable("TEMP", Dir)
-    frmMakeStartPara.Tools._ConfigDriver = Dir
+    ' Tools reads TEMP when it starts, which Mono may do as soon as a method that names it is compiled.
+    SetConfigDriver()
     timer.Start()
     Dim passed As Integer = 0, failed As Integer = 0
     For Each t As Type In GetType(Runner).Assembly.GetTypes().Where(Function(x) x.Name.EndsWith("Tests"))
@@ -37,6 +38,10 @@ Public Module Runner
     Next
     Console.WriteLine(passed & " passed, " & failed & " failed")
     Environment.Exit(If(failed = 0, 0, 1))
+  End Sub
+
+  Private Sub SetConfigDriver()
+    frmMakeStartPara.Tools._ConfigDriver = Dir
   End Sub
 
   ''' <summary>Once a form of that type is shown, runs the action on it.</summary>
