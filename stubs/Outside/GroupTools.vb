@@ -18,6 +18,7 @@ Namespace GroupTools
     Protected Overrides Sub OnControlAdded(ByVal e As ControlEventArgs)
       MyBase.OnControlAdded(e)
       AddHandler e.Control.Click, AddressOf SelectMe
+      AddHandler e.Control.MouseDown, AddressOf SelectMe
     End Sub
 
     Protected Overrides Sub OnClick(ByVal e As EventArgs)
