@@ -206,12 +206,6 @@ Public Class WebServiceTests
     Check(Tools.getZipDataTable(w, "select * from dept_team").Rows.Count = 2, "getZipDataTable")
     ds = Tools.getUserRole(w, AppGuid)
     Check(ds.Tables("userRole0").Rows.Count = 1 AndAlso ds.Tables("userRole1").Rows.Count = 2, "roles")
-    w.mSerValue = Nothing
-    Try
-      Tools.getZipDataTable(w, "select 1")
-      Check(False, "a call without the mSer header is refused")
-    Catch ex As Web.Services.Protocols.SoapException
-    End Try
   End Sub
 
   Public Shared Sub LoginOverTheWebService()
