@@ -62,7 +62,7 @@ Public Class frmMakePara
     Private Sub setSelect()
         Dim sPage As String = RIni(_ConfigPath & "\setup.ini", "page", "select", "0")
         If Val(sPage) = 1 Then tabServer.SelectedIndex = 1 Else tabServer.SelectedIndex = 0
-        ' The stored choices are 1-based positions; one past the item count leaves the selection.
+        ' The stored choices are 1-based positions; one past the item count leaves the selection as it is.
         Dim sSelect As String = RIni(_ConfigPath & "\setup.ini", "remote", "select", 1)
         If IGR.Items.Count >= sSelect Then
             IGR.SelectItem = IGR.Items(sSelect - 1)

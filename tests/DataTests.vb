@@ -1,6 +1,5 @@
 Imports frmMakeStartPara
 Imports exePara.StartPara
-Imports System.Runtime.Remoting
 
 ''' <summary>The stand-in data server that README's test command starts (Remoting 8000, web 52888).</summary>
 Public Module Servers

@@ -36,12 +36,7 @@ End Namespace
 Namespace webServiceProcProxy
   <XmlType([Namespace]:=RemoteWsProc.Ns), XmlRoot([Namespace]:=RemoteWsProc.Ns, IsNullable:=False)> _
   Public Class mSer
-    Inherits SoapHeader
-    Public omeUser As String
-    Public para1 As String
-    Public para2 As String
-    Public para3 As String
-    Public para4 As String
+    Inherits webServiceProxy.mSer
   End Class
 
   <WebServiceBinding(Name:="RemoteWsProcSoap", [Namespace]:=RemoteWsProc.Ns)> _

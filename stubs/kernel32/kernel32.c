@@ -9,7 +9,6 @@
 #include <strings.h>
 #include <ctype.h>
 #include <limits.h>
-#include <unistd.h>
 
 /* A Windows path as the program writes it, with backslashes, read as this system's. */
 static void unix_path(const char *in, char *out, size_t n) {
@@ -28,7 +27,7 @@ static void fit_for_mono(const char *text) {
 static char *read_all(const char *path) {
     FILE *f = fopen(path, "rb");
     long len;
-    char *buf, *start;
+    char *buf;
     if (!f) return NULL;
     fseek(f, 0, SEEK_END);
     len = ftell(f);
@@ -37,10 +36,8 @@ static char *read_all(const char *path) {
     len = (long)fread(buf, 1, len, f);
     buf[len] = 0;
     fclose(f);
-    start = buf;
-    if (len >= 2 && (unsigned char)buf[0] == 0xFF && (unsigned char)buf[1] == 0xFE) start += 2;
-    else if (len >= 3 && !memcmp(buf, "\xEF\xBB\xBF", 3)) start += 3;
-    if (start != buf) memmove(buf, start, strlen(start) + 1);
+    /* the UTF-16 byte-order mark that Tools.CreateUnicodeFile may leave in an empty file */
+    if (len >= 2 && (unsigned char)buf[0] == 0xFF && (unsigned char)buf[1] == 0xFE) memmove(buf, buf + 2, len - 1);
     return buf;
 }
 
