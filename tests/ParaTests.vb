@@ -35,7 +35,12 @@ Public Class IniTests
   End Sub
 
   Public Shared Sub NotRunningInVisualStudio()
-    Check(Not Globals.RunningInVisualStudio(), "run directly")
+    Dim start As New ProcessStartInfo(Reflection.Assembly.GetExecutingAssembly().Location, "RunningInVisualStudio") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+    Using p As Process = Process.Start(start)
+      Dim sOut As String = p.StandardOutput.ReadToEnd() & p.StandardError.ReadToEnd()
+      p.WaitForExit()
+      Check(sOut = "False", "as the first kernel32 call of a process: " & sOut)
+    End Using
   End Sub
 End Class
 

@@ -12,7 +12,12 @@ Public Module Runner
   Private waited As Integer
 
   <STAThread()>
-  Public Sub Main()
+  Public Sub Main(ByVal args() As String)
+    ' Started again by a test with this argument: a process in which no kernel32 call ran before.
+    If args.Length > 0 AndAlso args(0) = "RunningInVisualStudio" Then
+      Console.Write(frmMakeStartPara.Globals.RunningInVisualStudio())
+      Return
+    End If
     IO.Directory.CreateDirectory(Dir)
     Environment.SetEnvironmentVariable("TEMP", Dir)
     ' Tools reads TEMP when it starts, which Mono may do as soon as a method that names it is compiled.
