@@ -4,7 +4,7 @@
 #   bash run.sh example [settings-folder]     the example, on your X display
 set -e
 cd "$(dirname "$0")"
-PACKAGES="mono-devel libmono-system-windows-forms4.0-cil libmono-sqlite4.0-cil libmono-system-web-services4.0-cil libmono-system-management4.0-cil libsqlite3-0 xvfb xauth gcc"
+PACKAGES="mono-devel libmono-system-windows-forms4.0-cil libmono-sqlite4.0-cil libmono-system-web-services4.0-cil libsqlite3-0 xvfb xauth gcc"
 if ! dpkg -s $PACKAGES >/dev/null 2>&1; then
   apt-get update -q && DEBIAN_FRONTEND=noninteractive apt-get install -y -q $PACKAGES
 fi

@@ -42,6 +42,12 @@ Public Class IniTests
       Check(sOut = "False", "as the first kernel32 call of a process: " & sOut)
     End Using
   End Sub
+
+  Public Shared Sub BiosIdIsTheBoardSerial()
+    Dim sFile As String = "/sys/class/dmi/id/board_serial"
+    Dim sSerial As String = If(IO.File.Exists(sFile), IO.File.ReadAllText(sFile).TrimEnd(ControlChars.Cr, ControlChars.Lf), "")
+    Check(Tools.getBiosOnlyid() = sSerial, "the serial that the machine reports")
+  End Sub
 End Class
 
 Public Class OtherServerTests
