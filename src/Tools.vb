@@ -50,12 +50,13 @@ Public Module Tools
   Public Function ShowOtherLogin(ByVal sTitle As String, _
                                   ByRef oNetPara As exePara.StartPara.netPara, _
                                Optional ByVal sInstance As String = "Server/RemoteObject") As exePara.StartPara.netPara
-    Dim f As New frmMakeParaOther
-    f.setTitle(sTitle)
-    f.oOtherNetPara = oNetPara
-    f.sInstance = sInstance
-    f.ShowDialog()
-    Return f.oOtherNetPara
+    Using f As New frmMakeParaOther
+      f.setTitle(sTitle)
+      f.oOtherNetPara = oNetPara
+      f.sInstance = sInstance
+      f.ShowDialog()
+      Return f.oOtherNetPara
+    End Using
   End Function
 
 
@@ -394,7 +395,7 @@ Public Module Tools
     If My.Computer.FileSystem.FileExists(sLogonFile) = False Then
       Return Nothing
     End If
-    Shell(sLogonFile & " REMOTE", AppWinStyle.NormalFocus, True)
+    Process.Start(sLogonFile, "REMOTE").WaitForExit()
     Dim sDataPortIp As String
     Dim sWebPortIp As String
     Dim Password As String
@@ -446,9 +447,10 @@ Public Module Tools
 
   End Function
   Private Function LoginByMe(ByRef oReturn As exePara.StartPara.StartPara, ByVal dIsMain As Boolean) As exePara.StartPara.StartPara
-    Dim f As New frmMakePara
-    f.ShowDialog()
-    oReturn = f.oExePara
+    Using f As New frmMakePara
+      f.ShowDialog()
+      oReturn = f.oExePara
+    End Using
     If dIsMain Then
       Return oReturn
     Else
@@ -463,9 +465,7 @@ Public Module Tools
   Public Function getRemote(ByVal sUserName As String, ByVal sPassword As String, ByRef myPz As Byte(), ByVal oexePara As exePara.StartPara.StartPara) As Object
     Dim oRe As IDbInterFaces.IRemoteDb = Nothing
     oRe = CType(Activator.GetObject(GetType(IDbInterFaces.IRemoteDb), oexePara.netPara.endPoint(False)), IDbInterFaces.IRemoteDb)
-    If Not myPz Is Nothing Then
-      myPz = mSer.mSer.CreatePz(sUserName & "_MicroCodE", sPassword & "<PASSWORD_SALT>")
-    End If
+    myPz = mSer.mSer.CreatePz(sUserName & "_MicroCodE", sPassword & "<PASSWORD_SALT>")
     Return oRe
   End Function
   Public Function getOther1(ByVal sUserName As String, ByVal sPassword As String, ByRef myPz As Byte(), ByVal oexePara As exePara.StartPara.StartPara) As Object
@@ -567,11 +567,12 @@ Public Module Tools
     Return s
   End Function
   Public Sub changePassword(ByVal oRemote As Object, ByVal myPz As Byte(), ByVal sUserId As String)
-    Dim f1 As New frmChangePasssword
-    f1.UserId = sUserId
-    f1.oRemote = oRemote
-    f1.myPz = myPz
-    f1.ShowDialog()
+    Using f1 As New frmChangePasssword
+      f1.UserId = sUserId
+      f1.oRemote = oRemote
+      f1.myPz = myPz
+      f1.ShowDialog()
+    End Using
   End Sub
   Public Function checkUser(ByRef oexePara As exePara.StartPara.StartPara, ByVal oRemote As Object, ByVal myPz As Byte(), Optional ByVal dForceUse As Boolean = False, Optional ByVal dIsSupperUser As Boolean = False) As Boolean
     If dForceUse = False Then
@@ -579,12 +580,13 @@ Public Module Tools
         Return True
       End If
     End If
-    Dim f1 As New frmUserLogin
-    f1.dIsSupperUser = dIsSupperUser
-    f1.oexePara = oexePara
-    f1.oRemote = oRemote
-    f1.myPz = myPz
-    f1.ShowDialog()
+    Using f1 As New frmUserLogin
+      f1.dIsSupperUser = dIsSupperUser
+      f1.oexePara = oexePara
+      f1.oRemote = oRemote
+      f1.myPz = myPz
+      f1.ShowDialog()
+    End Using
     If oexePara.webuser Is Nothing Then
       Return False
     Else

@@ -72,6 +72,7 @@ Public Class frmUserLogin
     End Sub
     Private Sub CheckUser()
         Dim dsRow As DataRow
+        lab_error.Text = "用户或密码错误!"
         Try
             getDataSet()
             If dSet Is Nothing Then
@@ -133,6 +134,7 @@ Public Class frmUserLogin
 
     Private Sub getDataSet()
         Dim oRun As New running
+        dSet = Nothing
         Try
             oRun.Text = "正在验证用户身份..."
             oRun.Show()

@@ -24,14 +24,13 @@ Public Module Servers
   End Function
 
   Public Function Remote(ByRef pz As Byte()) As IDbInterFaces.IRemoteDb
-    pz = New Byte() {}
     Return CType(Tools.getRemote("admin", "admin123", pz, Para()), IDbInterFaces.IRemoteDb)
   End Function
 End Module
 
 Public Class RemotingTests
   Public Shared Sub ConnectGivesProxiesAtTheEndpoints()
-    Dim pz As Byte() = New Byte() {}
+    Dim pz As Byte() = Nothing
     Dim p As StartPara = Para()
     Dim o As Object = Tools.getRemote("admin", "admin123", pz, p)
     Check(o.ToString() = "ComponentClass.RemoteDb" AndAlso pz.Length > 0, "getRemote reaches the server")
