@@ -15,7 +15,7 @@ Public Module Program
       Console.WriteLine("No server chosen.")
       Return
     End If
-    Dim pz As Byte() = New Byte() {}
+    Dim pz As Byte() = Nothing
     Dim isWeb As Boolean = p.netPara.Ip = ""
     Dim oRemote As Object = If(isWeb, Tools.getWebRemote("", "", p), Tools.getRemote("", "", pz, p))
     If Not Tools.checkUser(p, oRemote, pz) Then
