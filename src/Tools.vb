@@ -10,7 +10,7 @@ Public Module Tools
   Public _ConfigDriver As String = "D:\"
   Public _ConfigPath As String = "D:\MicrocodeConfig"
   Private sLogonFile As String = AppDomain.CurrentDomain.SetupInformation.ApplicationBase & "\Logon.exe"
-  Private sSharedField As String = System.Environment.GetEnvironmentVariable("TEMP") & "\meLcb09eaf19a17.tmp"
+  Private sSharedFile As String = System.Environment.GetEnvironmentVariable("TEMP") & "\meLcb09eaf19a17.tmp"
   Private Declare Unicode Function WritePrivateProfileStringW Lib "kernel32" Alias "WritePrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Int32
 
   Private Declare Unicode Function GetPrivateProfileStringW Lib "kernel32" Alias "GetPrivateProfileStringW" (ByVal lpApplicationName As String, _
@@ -66,16 +66,16 @@ Public Module Tools
   Public Sub WIni(ByVal filename As String, ByVal Section As String, ByVal key As String, ByVal Value As String)
 
     Dim sAppPath As String = AppDomain.CurrentDomain.SetupInformation.ApplicationBase
-    Dim bSize As String
+    Dim sBuffer As String
     If My.Computer.FileSystem.FileExists(sAppPath & "\Unicode.txt") Then
       If Not My.Computer.FileSystem.FileExists(filename) Then
         CreateUnicodeFile(filename)
       End If
       WritePrivateProfileStringW(Section, key, Value, filename)
     Else
-      bSize = New String(CChar(" "), 2048)
-      bSize = Value & vbNullChar
-      WritePrivateProfileString(Section, key, bSize, filename)
+      sBuffer = New String(CChar(" "), 2048)
+      sBuffer = Value & vbNullChar
+      WritePrivateProfileString(Section, key, sBuffer, filename)
     End If
   End Sub
 
@@ -83,18 +83,18 @@ Public Module Tools
                   ByVal key As String, ByVal idefault As String) As String
     Dim sAppPath As String = AppDomain.CurrentDomain.SetupInformation.ApplicationBase
     If My.Computer.FileSystem.FileExists(sAppPath & "\Unicode.txt") Then
-      Dim sTemp As String = "", temp1 As String, temp2 As Long = 0
-      temp1 = New String(CChar(" "), 2048)
-      GetPrivateProfileStringW(Section, key, idefault, temp1, 2048, filename)
-      temp2 = InStr(temp1, vbNullChar)
-      sTemp = Trim(Mid(temp1, 1, CInt((temp2) - 1)))
+      Dim sTemp As String = "", sBuffer As String, iEnd As Long = 0
+      sBuffer = New String(CChar(" "), 2048)
+      GetPrivateProfileStringW(Section, key, idefault, sBuffer, 2048, filename)
+      iEnd = InStr(sBuffer, vbNullChar)
+      sTemp = Trim(Mid(sBuffer, 1, CInt((iEnd) - 1)))
       Return sTemp
     Else
-      Dim sTemp As String = "", temp1 As String, temp2 As Long = 0
-      temp1 = New String(CChar(" "), 2048)
-      GetPrivateProfileString(Section, key, idefault, temp1, 2048, filename)
-      temp2 = InStr(temp1, vbNullChar)
-      sTemp = Trim(Mid(temp1, 1, CInt((temp2) - 1)))
+      Dim sTemp As String = "", sBuffer As String, iEnd As Long = 0
+      sBuffer = New String(CChar(" "), 2048)
+      GetPrivateProfileString(Section, key, idefault, sBuffer, 2048, filename)
+      iEnd = InStr(sBuffer, vbNullChar)
+      sTemp = Trim(Mid(sBuffer, 1, CInt((iEnd) - 1)))
       Return sTemp
     End If
   End Function
@@ -359,10 +359,10 @@ Public Module Tools
         End If
       End If
       Try
-        Dim oReturn1 As System.Reflection.Assembly
-        oReturn1 = System.Reflection.Assembly.GetEntryAssembly()
+        Dim oEntryAssembly As System.Reflection.Assembly
+        oEntryAssembly = System.Reflection.Assembly.GetEntryAssembly()
         Dim ts As System.Type()
-        ts = oReturn1.GetTypes
+        ts = oEntryAssembly.GetTypes
 
         For Each t As System.Type In ts
           If UCase(t.Namespace) = "IXMAIN.MY" Then
@@ -396,19 +396,19 @@ Public Module Tools
       Return Nothing
     End If
     Process.Start(sLogonFile, "REMOTE").WaitForExit()
-    Dim sDataPortIp As String
-    Dim sWebPortIp As String
+    Dim sDataIp As String
+    Dim sWebPort As String
     Dim Password As String
     Dim Server As String, RemotingPort As String
     Dim sWebuserId As String
-    sDataPortIp = RIni(sSharedField, "logon", "Ip", "")
-    sWebPortIp = RIni(sSharedField, "logon", "port", "")
-    Password = RIni(sSharedField, "logon", "Password", "")
-    Server = RIni(sSharedField, "logon", "Server", "0")
-    sWebuserId = RIni(sSharedField, "logon", "UserId", "")
-    RemotingPort = RIni(sSharedField, "logon", "RemotingPort", "8000")
-    If My.Computer.FileSystem.FileExists(sSharedField) Then
-      My.Computer.FileSystem.DeleteFile(sSharedField)
+    sDataIp = RIni(sSharedFile, "logon", "Ip", "")
+    sWebPort = RIni(sSharedFile, "logon", "port", "")
+    Password = RIni(sSharedFile, "logon", "Password", "")
+    Server = RIni(sSharedFile, "logon", "Server", "0")
+    sWebuserId = RIni(sSharedFile, "logon", "UserId", "")
+    RemotingPort = RIni(sSharedFile, "logon", "RemotingPort", "8000")
+    If My.Computer.FileSystem.FileExists(sSharedFile) Then
+      My.Computer.FileSystem.DeleteFile(sSharedFile)
     End If
     If Val(Server) = 0 Then
       oReturn = Nothing
@@ -419,24 +419,24 @@ Public Module Tools
     End If
     oReturn.webuserId = sWebuserId
     oReturn.netPara.netMode = exePara.StartPara.RemoteMode.client
-    oReturn.netPara.Ip = sDataPortIp
+    oReturn.netPara.Ip = sDataIp
     oReturn.netPara.port = RemotingPort
     oReturn.netPara.Instance = "Server/RemoteObject"
 
 
     oReturn.netParaPro.netMode = exePara.StartPara.RemoteMode.client
-    oReturn.netParaPro.Ip = sDataPortIp
+    oReturn.netParaPro.Ip = sDataIp
     oReturn.netParaPro.port = RemotingPort
     oReturn.netParaPro.Instance = "Server/RemoteObject"
 
     oReturn.webPara.netMode = exePara.StartPara.RemoteMode.webMode
-    oReturn.webPara.Ip = sDataPortIp
-    oReturn.webPara.port = sWebPortIp
+    oReturn.webPara.Ip = sDataIp
+    oReturn.webPara.port = sWebPort
     oReturn.webPara.Instance = "RemoteWSDb.asmx"
 
     oReturn.webParaPro.netMode = exePara.StartPara.RemoteMode.webMode
-    oReturn.webParaPro.Ip = sDataPortIp
-    oReturn.webParaPro.port = sWebPortIp
+    oReturn.webParaPro.Ip = sDataIp
+    oReturn.webParaPro.port = sWebPort
     oReturn.webParaPro.Instance = "RemoteWSProc.asmx"
 
     If dIsMain Then

@@ -3,7 +3,7 @@ Imports exePara.StartPara
 
 Public Class frmMakeParaOther
 
-    Public oExePara As startPara = Nothing
+    Public oExePara As StartPara = Nothing
     Public oOtherNetPara As netPara = Nothing
     Public sInstance As String = "Server/RemoteObject"
 
