@@ -73,7 +73,6 @@ Public Module Tools
       End If
       WritePrivateProfileStringW(Section, key, Value, filename)
     Else
-      sBuffer = New String(CChar(" "), 2048)
       sBuffer = Value & vbNullChar
       WritePrivateProfileString(Section, key, sBuffer, filename)
     End If
@@ -83,18 +82,18 @@ Public Module Tools
                   ByVal key As String, ByVal idefault As String) As String
     Dim sAppPath As String = AppDomain.CurrentDomain.SetupInformation.ApplicationBase
     If My.Computer.FileSystem.FileExists(sAppPath & "\Unicode.txt") Then
-      Dim sTemp As String = "", sBuffer As String, iEnd As Long = 0
-      sBuffer = New String(CChar(" "), 2048)
+      Dim sTemp As String = "", sBuffer As String, iEnd As Integer = 0
+      sBuffer = New String(" "c, 2048)
       GetPrivateProfileStringW(Section, key, idefault, sBuffer, 2048, filename)
       iEnd = InStr(sBuffer, vbNullChar)
-      sTemp = Trim(Mid(sBuffer, 1, CInt((iEnd) - 1)))
+      sTemp = Trim(Mid(sBuffer, 1, iEnd - 1))
       Return sTemp
     Else
-      Dim sTemp As String = "", sBuffer As String, iEnd As Long = 0
-      sBuffer = New String(CChar(" "), 2048)
+      Dim sTemp As String = "", sBuffer As String, iEnd As Integer = 0
+      sBuffer = New String(" "c, 2048)
       GetPrivateProfileString(Section, key, idefault, sBuffer, 2048, filename)
       iEnd = InStr(sBuffer, vbNullChar)
-      sTemp = Trim(Mid(sBuffer, 1, CInt((iEnd) - 1)))
+      sTemp = Trim(Mid(sBuffer, 1, iEnd - 1))
       Return sTemp
     End If
   End Function
@@ -248,8 +247,7 @@ Public Module Tools
               "(select top 1 emp0.did from emp0 left join employees  on (emp0.eid=employees.Id) where employees.webid='" & sWebUserId & "');"
     sSelect = sSelect & "select * from Employees where webid='" & sWebUserId & "';"
     sSelect = sSelect & "select * from webuser where userid='" & sWebUserId & "'"
-    Dim otest As System.Data.DataSet = getZipDataSet(oRemoting, sSelect, "Dept_team,Employees,webuser")
-    Return otest
+    Return getZipDataSet(oRemoting, sSelect, "Dept_team,Employees,webuser")
   End Function
 
   ''' <summary>
@@ -311,7 +309,6 @@ Public Module Tools
   ''' <param name="oPara"></param>
   ''' <remarks></remarks>
   Public Sub SendPara(ByVal oPara As StartPara)
-    Dim opara1 As exePara.StartPara.StartPara = Nothing
     Dim filePath, strFile As String
     filePath = System.Environment.GetEnvironmentVariable("TEMP")
     strFile = filePath & "\" & "meTCFA9-abec-cb09eaf19a17.tmp"

@@ -6,7 +6,6 @@ Public Class frmChangePasssword
 
     Public oRemote As Object = Nothing
     Public myPz() As Byte
-    Private _Userid As String = ""
 
     Public Property UserId() As String
         Get

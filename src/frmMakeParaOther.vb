@@ -96,7 +96,6 @@ Public Class frmMakeParaOther
     End Sub
 
     Private Sub p_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles p_Ok.Click
-        Dim sPage As String = "0"
         ' A netPara supplied by the caller is filled in place rather than replaced.
         If oOtherNetPara Is Nothing Then
             oOtherNetPara = New exePara.StartPara.netPara
@@ -107,8 +106,7 @@ Public Class frmMakeParaOther
         End If
      
         If IGR.SelectItem Is Nothing = False Then
-            sPage = "0"
-            WIni(_ConfigPath & "\setup.ini", "page", "select", Val(sPage).ToString)
+            WIni(_ConfigPath & "\setup.ini", "page", "select", "0")
             CType(IGR.SelectItem, RemotingItem).MakeParaOther(oOtherNetPara, Me.sInstance)
         Else
             MsgBox("请选择有效的服务器!!")

@@ -35,8 +35,6 @@ Public Class frmUserLogin
     End Sub
 
     Private Sub butt_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butt_Ok.Click
-        Dim isSuccess As Boolean = False
-        Dim retMsg As String = ""
         If Me.text_User.Text.Trim = "" Then
             text_User.Focus()
             Exit Sub
